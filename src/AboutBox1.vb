@@ -31,7 +31,7 @@ Public NotInheritable Class AboutBox1
 
     Private Sub LinkLabel1_LinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked
         ' Opens this fixed address whatever the link label currently displays.
-        Process.Start("http://www.videotool.example")
+        Process.Start("xdg-open", "http://www.videotool.example")
     End Sub
 
 End Class

@@ -70,7 +70,9 @@ Public Class Converter
 
             GetPathToFFMpeg()
 
-            For Each lvi As ListViewItem In lvFiles.Items
+            ' Walks a copy: under Mono the Items enumerator is live, and removing the current item
+            ' would skip the next one.
+            For Each lvi As ListViewItem In lvFiles.Items.Cast(Of ListViewItem).ToList()
                 If IO.File.Exists(lvi.Text) Then
                     QueueFileForConversion(lvi.Text)
                 End If

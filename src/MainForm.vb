@@ -815,7 +815,7 @@ Public Class Mainform
     End Sub
 
     Private Sub HelpToolStripMenuItem1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles HelpToolStripMenuItem1.Click
-        System.Diagnostics.Process.Start("http://www.mediasaver.example/help-screenshots.html")
+        System.Diagnostics.Process.Start("xdg-open", "http://www.mediasaver.example/help-screenshots.html")
     End Sub
 
 
@@ -844,7 +844,7 @@ Public Class Mainform
             If strOnlineVersion.Contains(strMyVersion) = False Then
                 Dim strmsg As String = "A new version is available. Do you want to go to the download page?"
                 If MessageBox.Show(strmsg, "YouTube downloader", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1) = Windows.Forms.DialogResult.Yes Then
-                    System.Diagnostics.Process.Start("http://www.mediasaver.example/get-latest.html")
+                    System.Diagnostics.Process.Start("xdg-open", "http://www.mediasaver.example/get-latest.html")
                 End If
             Else
                 If IsSilent = False Then
@@ -863,7 +863,7 @@ Public Class Mainform
         End Try
     End Sub
     Private Sub TipsToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles TipsToolStripMenuItem.Click
-        System.Diagnostics.Process.Start("http://www.mediasaver.example/help-tips.html")
+        System.Diagnostics.Process.Start("xdg-open", "http://www.mediasaver.example/help-tips.html")
     End Sub
     Private Sub LinkLabel1_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked
         MessageBox.Show(YoutubeDownloadUtils.GetDisclaimer(), "YouTube downloader", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)

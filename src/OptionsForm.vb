@@ -85,6 +85,6 @@ Public Class OptionsForm
     End Sub
 
     Private Sub btnInputFile_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnInputFile.Click
-        Process.Start("http://www.helpdesk.example/tips.html")
+        Process.Start("xdg-open", "http://www.helpdesk.example/tips.html")
     End Sub
 End Class
