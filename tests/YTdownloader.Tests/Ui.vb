@@ -29,9 +29,14 @@ Friend Class Ui
         End Get
     End Property
 
+    ''' <summary>Exceptions that reached the message loop: a test fails on them.</summary>
+    Private Shared ReadOnly Failures As New List(Of Exception)
+
     Shared Sub New()
+        AddHandler Application.ThreadException, Sub(sender, e) Failures.Add(e.Exception)
         Environment.SetEnvironmentVariable("XDG_DATA_HOME", Path.Combine(Root, "home"))
         Environment.SetEnvironmentVariable("BROWSER", "mkdir -p " & Opened & "/%s")
+        Environment.SetEnvironmentVariable("MONO_BROWSER_ENGINE", "webkit")
     End Sub
 
     ''' <summary>Shows the main window as the program does, with these settings saved first.</summary>
@@ -61,7 +66,8 @@ Friend Class Ui
             Dim handler = handlers.FirstOrDefault(Function(h) h.Key Is form.GetType())
             If handler.Value IsNot Nothing AndAlso form.Visible Then
                 handlers.Remove(handler)
-                handler.Value.Invoke(form)
+                ' Posted, so that this tick ends first and can answer the message boxes it shows.
+                form.BeginInvoke(New MethodInvoker(Sub() handler.Value.Invoke(form)))
             End If
         Next
     End Sub
@@ -112,5 +118,8 @@ Friend Class Ui
         Next
         Pump()
         watch.Dispose()
+        Dim failed As Exception() = Failures.ToArray()
+        Failures.Clear()
+        If failed.Length > 0 Then Throw New AggregateException(failed)
     End Sub
 End Class
