@@ -10,8 +10,9 @@ Public Class BrowserTests
         site.Use()
     End Sub
 
-    Private Const Pattern As String = "http://www.youtube.com/watch?v=aVx3kP9QmTw"
-    Private Const Bars As String = "http://www.youtube.com/watch?v=Bq7nR2sLx0E"
+    Friend Const Pattern As String = "http://www.youtube.com/watch?v=aVx3kP9QmTw"
+    Friend Const Bars As String = "http://www.youtube.com/watch?v=Bq7nR2sLx0E"
+    Friend Const Mandelbrot As String = "http://www.youtube.com/watch?v=Zt4mW8cHy1U"
 
     ''' <summary>Browse > To YouTube URL... with this address, as a user types it.</summary>
     Friend Shared Sub Browse(ByVal ui As Ui, ByVal main As Mainform, ByVal address As String)
@@ -28,6 +29,8 @@ Public Class BrowserTests
     Public Sub WatchPageBuildsTheQualityListAndAPageWithoutStreamsEmptiesIt()
         Using ui As New Ui
             Dim main As Mainform = ui.ShowMain()
+            Assert.True(Ui.WaitUntil(Function() main.Text = "YouTube"))
+            Assert.Contains("Donate", main.WebBrowserPayPal.DocumentText)
             Browse(ui, main, Pattern)
             Assert.Equal("Test Pattern - YouTube", main.Text)
             Assert.Equal({"MP4 Medium 360p", "WebM Medium 360p"}, main.cbVidQuality.Items.Cast(Of String).OrderBy(Function(q) q))
