@@ -25,12 +25,8 @@ Public Class ConverterTests
             conv.OK_Button.PerformClick()
             Assert.Equal(0, conv.lvFiles.Items.Count)
             Dim status As StatusForm = Application.OpenForms.OfType(Of StatusForm).Single()
-            Assert.True(Ui.WaitUntil(Function()
-                                         For Each row As ListViewItem In status.lvProgress.Items
-                                             rowTypes.Add(row.SubItems(3).Text)
-                                         Next
-                                         Return Directory.GetFiles(folder, "*-MP3 192 kbits.mp3").Length = 2 And status.lvProgress.Items.Count = 0
-                                     End Function))
+            Assert.True(Ui.WaitForJobs(status, rowTypes))
+            Assert.Equal(2, Directory.GetFiles(folder, "*-MP3 192 kbits.mp3").Length)
             Assert.Contains("Conversion", rowTypes)
             Assert.All(Directory.GetFiles(folder, "*.mp3"), Sub(f) Assert.True(New FileInfo(f).Length > 10000))
             Assert.Empty(ui.Messages)

@@ -11,16 +11,6 @@ Public Class DownloadTests
         site.Use()
     End Sub
 
-    ''' <summary>Pumps until the status window is empty again, keeping every kind of row it showed.</summary>
-    Private Shared Function WaitForJobs(ByVal status As StatusForm, Optional ByVal kinds As HashSet(Of String) = Nothing) As Boolean
-        Return Ui.WaitUntil(Function()
-                                For Each row As ListViewItem In status.lvProgress.Items
-                                    If kinds IsNot Nothing Then kinds.Add(row.SubItems(3).Text)
-                                Next
-                                Return status.lvProgress.Items.Count = 0
-                            End Function)
-    End Function
-
     Private Shared Function Download(ByVal main As Mainform, ByVal quality As String) As StatusForm
         main.cbVidQuality.Text = quality
         main.btnDownload.PerformClick()
@@ -48,7 +38,7 @@ Public Class DownloadTests
             Assert.Equal({"The folder you entered does not exist", "Please select an input quality format"}, ui.Messages)
 
             Dim kinds As New HashSet(Of String)
-            Assert.True(WaitForJobs(Download(main, "WebM Medium 360p"), kinds))
+            Assert.True(Ui.WaitForJobs(Download(main, "WebM Medium 360p"), kinds))
             Assert.Equal({"Queue", "Download"}, kinds)
             Dim saved As String = Directory.GetFiles(folder).Single()
             Assert.Matches("/Test Pattern-[0-9]+\.webm$", saved)
@@ -64,7 +54,7 @@ Public Class DownloadTests
             Dim main As Mainform = ui.ShowMain(folder, "MP3", "MP3 128 kbit/s")
             BrowserTests.Browse(ui, main, BrowserTests.Bars)
             Dim kinds As New HashSet(Of String)
-            Assert.True(WaitForJobs(Download(main, "FLV Small 240p"), kinds))
+            Assert.True(Ui.WaitForJobs(Download(main, "FLV Small 240p"), kinds))
             Assert.Equal({"Queue", "Download", "Conversion"}, kinds)
             Assert.Single(Directory.GetFiles(folder, "Colour Bars  Tone-*.flv"))
             Dim converted As String = Directory.GetFiles(folder, "Colour Bars  Tone-*-MP3 128 kbits.mp3").Single()
@@ -83,7 +73,7 @@ Public Class DownloadTests
             Assert.Equal({"There is no item selected for removal from list"}, ui.Messages)
             status.lvProgress.Items(0).Selected = True
             status.btnCancelOne.PerformClick()
-            Assert.True(WaitForJobs(status) And Ui.WaitUntil(Function() Directory.GetFiles(folder).Length = 0))
+            Assert.True(Ui.WaitForJobs(status) And Ui.WaitUntil(Function() Directory.GetFiles(folder).Length = 0))
 
             Download(main, "MP4 HD 720p")
             Threading.Thread.Sleep(20)

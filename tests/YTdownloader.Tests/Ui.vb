@@ -82,6 +82,16 @@ Friend Class Ui
         Return True
     End Function
 
+    ''' <summary>Pumps until the status window is empty again, keeping every kind of row it showed.</summary>
+    Public Shared Function WaitForJobs(ByVal status As YTdownloader.StatusForm, Optional ByVal kinds As HashSet(Of String) = Nothing) As Boolean
+        Return Ui.WaitUntil(Function()
+                                For Each row As ListViewItem In status.lvProgress.Items
+                                    If kinds IsNot Nothing Then kinds.Add(row.SubItems(3).Text)
+                                Next
+                                Return status.lvProgress.Items.Count = 0
+                            End Function)
+    End Function
+
     Public Shared Sub Pump()
         Application.DoEvents()
         Threading.Thread.Sleep(20)
