@@ -38,6 +38,7 @@ Public Class Converter
         Dim b As New LinearGradientBrush(p1, p2, Color.FromArgb(230, 230, 230), Color.LightGray)
 
         e.Graphics.FillRectangle(b, rect)
+        b.Dispose()
     End Sub
 
 
@@ -88,15 +89,16 @@ Public Class Converter
 
     Private Sub QueueFileForConversion(ByVal Filename As String)
         Dim [of] As String = IO.Path.GetFileNameWithoutExtension(Filename)
-        ' Suffix is the current second then millisecond, unpadded: "clip" at 12 s 5 ms becomes
-        ' "clip-125". It keeps repeated names apart within one run.
-        [of] &= "-" & Date.Now.Second.ToString & Date.Now.Millisecond.ToString
+        ' Suffix is the current second then millisecond, padded to two and three digits: "clip" at
+        ' 1 s 5 ms becomes "clip-01005". It keeps repeated names apart within one run.
+        [of] &= "-" & Date.Now.Second.ToString("00") & Date.Now.Millisecond.ToString("000")
 
         [of] = txtOutputDir.Text & "\" & [of]
 
         ' Collapses the double separator when the folder already ends in "\": "C:\out\" & "\" &
-        ' "clip-125" gives "C:\out\clip-125".
-        [of] = [of].Replace("\\", "\")
+        ' "clip-01005" gives "C:\out\clip-01005". The first character is kept as it is, so a share
+        ' such as "\\server\out" keeps its leading "\\".
+        [of] = [of].Substring(0, 1) & [of].Substring(1).Replace("\\", "\")
 
         ' The output path carries no extension; the extension is looked up from the chosen type
         ' and format and passed separately.

@@ -97,6 +97,7 @@ Public Class Mainform
         Dim rectGradient As New Rectangle(0, 0, Me.Width, Me.Height)
         Dim gradientBrush As New LinearGradientBrush(New Point(0, 0), New Point(Me.Width, 0), Color.FromArgb(230, 230, 230), Color.LightGray)
         e.Graphics.FillRectangle(gradientBrush, rectGradient)
+        gradientBrush.Dispose()
     End Sub
 
     Private Sub Timer1_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Timer1.Tick
@@ -183,7 +184,7 @@ Public Class Mainform
             Return True
         End If
 
-        If workq.WorkWebClient.IsBusy Or workq.IsQueueItem Then
+        If (workq.WorkWebClient IsNot Nothing AndAlso workq.WorkWebClient.IsBusy) Or workq.IsQueueItem Then
             Return False
         End If
         If (workq.IsDownComplete And workq.IsConvertComplete) And Not workq.WorkConverter Is Nothing Then
@@ -280,11 +281,12 @@ Public Class Mainform
             Dim doctext As String = WebBrowser1.DocumentText
             Dim InputVidFileExt As String = ".flv"
 
-            ' Appends the time as hour, minute, second and millisecond without padding. For
-            ' example, 14:30:51.023 gives "Title-14305123".
-            Dim StrWorkFileName As String = YoutubeDownloadUtils.GetTitleFromYoutubeLink(WebBrowser1.DocumentText) & "-" & Date.Now.Hour.ToString() & Date.Now.Minute.ToString() & Date.Now.Second.ToString() & Date.Now.Millisecond.ToString()
+            ' Appends the time as hour, minute, second and millisecond, padded to two, two, two and
+            ' three digits. For example, 14:30:51.023 gives "Title-143051023".
+            Dim StrWorkFileName As String = YoutubeDownloadUtils.GetTitleFromYoutubeLink(WebBrowser1.DocumentText) & "-" & Date.Now.Hour.ToString("00") & Date.Now.Minute.ToString("00") & Date.Now.Second.ToString("00") & Date.Now.Millisecond.ToString("000")
             ' A folder ending in a backslash, such as "C:\", yields "C:\\Title…". The Replace a
-            ' few lines below collapses that to a single backslash.
+            ' few lines below collapses that to a single backslash, past the first character, so a
+            ' share such as "\\server\videos" keeps its leading "\\".
             Dim StrWorkFile As String = tbFolder.Text & "\" & YoutubeDownloadUtils.RemoveInvalidCharacters(StrWorkFileName)
 
             Dim strDownLoadLink As String = String.Empty
@@ -317,9 +319,9 @@ Public Class Mainform
                     Dim convinfo As New Mainform.ConversionInfo
                     ' The output gets a fresh millisecond suffix and no extension, so it never
                     ' equals the input name. The extension travels in ConvertFileExt. For example,
-                    ' with the millisecond at 457, "C:\V\T-14305123" becomes input
-                    ' "C:\V\T-14305123.flv" and output "C:\V\T-14305123457".
-                    convinfo.InputFileName = StrWorkFile.Replace("\\", "\")
+                    ' with the millisecond at 457, "C:\V\T-143051023" becomes input
+                    ' "C:\V\T-143051023.flv" and output "C:\V\T-143051023457".
+                    convinfo.InputFileName = StrWorkFile.Substring(0, 1) & StrWorkFile.Substring(1).Replace("\\", "\")
                     convinfo.OutputFileName = convinfo.InputFileName & DateTime.Now.Millisecond.ToString()
                     convinfo.InputFileName = convinfo.InputFileName & InputVidFileExt
                     convinfo.Title = StrWorkFileName
@@ -463,9 +465,9 @@ Public Class Mainform
         Dim strOutput As String
         Dim ffpegProc As Process = Nothing
         Try
-            ' This runs on the worker thread and updates the status list from there.
-            Control.CheckForIllegalCrossThreadCalls = False
-            Dim z As Mainform.WorkqueueItem = GetWorkqueueItem(convinfo.InputFileName)
+            ' This runs on the worker thread. The queue and the status list belong to the UI thread,
+            ' so the work on them is handed to it with Invoke.
+            Dim z As Mainform.WorkqueueItem = Me.Invoke(New Func(Of Mainform.WorkqueueItem)(Function() GetWorkqueueItem(convinfo.InputFileName)))
             z.IsConvertComplete = False
             z.IsConverting = True
             z.IsQueueItem = False
@@ -497,14 +499,14 @@ Public Class Mainform
                 End If
 
                 strOutput = ffmpegOutReader.ReadLine
-                UpdateConversionProgress(convinfo.Title, strOutput, convinfo.StartedAt)
+                Me.Invoke(New MethodInvoker(Sub() UpdateConversionProgress(convinfo.Title, strOutput, convinfo.StartedAt)))
                 System.Windows.Forms.Application.DoEvents()
             Loop Until ffpegProc.HasExited And strOutput = Nothing Or strOutput = ""
 
         Catch ex As Exception
             MessageBox.Show(ex.Message, "YouTube downloader", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Finally
-            YoutubeDownloadUtils.SetProcessDone(convinfo.Title, frmStatus.lvProgress)
+            Me.Invoke(New MethodInvoker(Sub() YoutubeDownloadUtils.SetProcessDone(convinfo.Title, frmStatus.lvProgress)))
         End Try
 
         Try
@@ -533,14 +535,14 @@ Public Class Mainform
             End If
 
             Try
-                ' The flags are set and the job removed under the lock, because this runs off the
-                ' UI thread while Timer1_Tick walks the same list.
-                SyncLock WorkArray
-                    Dim z As Mainform.WorkqueueItem = GetWorkqueueItem(convinfo.InputFileName)
-                    z.IsConvertComplete = True
-                    z.IsConverting = False
-                    WorkArray.Remove(z)
-                End SyncLock
+                ' The flags are set and the job removed on the UI thread, where Timer1_Tick walks the
+                ' same list and new jobs are added to it.
+                Me.Invoke(New MethodInvoker(Sub()
+                                                Dim z As Mainform.WorkqueueItem = GetWorkqueueItem(convinfo.InputFileName)
+                                                z.IsConvertComplete = True
+                                                z.IsConverting = False
+                                                WorkArray.Remove(z)
+                                            End Sub))
             Catch ex As Exception
 
             End Try
@@ -552,8 +554,8 @@ Public Class Mainform
     End Sub
 
     ''' <summary>
-    ''' Progress uses the time digits run together rather than seconds. Both the total and the
-    ''' current value are built the same way, and their ratio drives the bar. The values are Static,
+    ''' Progress counts hundredths of a second. Both the total and the current value are built the
+    ''' same way, and their ratio drives the bar. The values are Static,
     ''' which works because only one conversion runs at a time.
     ''' </summary>
     Private Sub UpdateConversionProgress(ByVal YTtitle As String, ByVal FFMpegOutput As String, ByVal StartedAt As Date)
@@ -565,13 +567,11 @@ Public Class Mainform
 
             If FFMpegOutput.Contains("Duration:") Then
                 ' Splitting "  Duration: 00:03:25.40, start…" on spaces and commas gives "", "",
-                ' "Duration:", then the time at index 3. "00:03:25.40" becomes "00032540", so the
-                ' total is 32540.
+                ' "Duration:", then the time at index 3. "00:03:25.40" is 205.4 seconds, so the
+                ' total is 20540.
                 Dim analyse() As String = FFMpegOutput.Split(New Char() {" "c, ","c})
                 Dim strDuration As String = analyse(3)
-                strDuration = strDuration.Replace(":", "")
-                strDuration = strDuration.Replace(".", "")
-                ReportConversionTotalTime = Convert.ToInt32(strDuration)
+                ReportConversionTotalTime = Convert.ToInt32(TimeSpan.Parse(strDuration, Globalization.CultureInfo.InvariantCulture).TotalMilliseconds / 10)
 
                 YoutubeDownloadUtils.ReportProgress(YTtitle, frmStatus.lvProgress, 1, ReportConversionTotalTime, "Conversion", StartedAt)
             End If
@@ -579,7 +579,7 @@ Public Class Mainform
             If FFMpegOutput.Contains("frame=") Or FFMpegOutput.Contains("time=") Then
                 ' Splitting "frame=  123 fps= 45 q=2.0 size=  1024kB time=00:00:05.12 bitrate=…"
                 ' on "=" puts "00:00:05.12 bitrate" at index 5. That gives 512, or about 2% of
-                ' 32540. Lines without "frame=" start at "size=", so the time is at index 2.
+                ' 20540. Lines without "frame=" start at "size=", so the time is at index 2.
                 Dim analyse() As String = FFMpegOutput.Split(New Char() {"="c})
                 Dim strTimeSofar As String = Space(1)
                 If FFMpegOutput.Contains("time=") Then
@@ -589,13 +589,11 @@ Public Class Mainform
                     strTimeSofar = analyse(5)
                 End If
 
-                strTimeSofar = strTimeSofar.Replace(":", "")
-                strTimeSofar = strTimeSofar.Replace(".", "")
                 strTimeSofar = strTimeSofar.Replace(" bitrate", "")
 
                 Static intReportSofar As Integer
                 ' Clamped so the bar never passes its total.
-                intReportSofar = Math.Min(ReportConversionTotalTime, Convert.ToInt32(strTimeSofar))
+                intReportSofar = Math.Min(ReportConversionTotalTime, Convert.ToInt32(TimeSpan.Parse(strTimeSofar, Globalization.CultureInfo.InvariantCulture).TotalMilliseconds / 10))
                 If intReportSofar <> ReportLastPercentage Then
                     YoutubeDownloadUtils.ReportProgress(YTtitle, frmStatus.lvProgress, intReportSofar, ReportConversionTotalTime, "Conversion", StartedAt)
                 End If

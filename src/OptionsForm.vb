@@ -58,6 +58,7 @@ Public Class OptionsForm
         Color.FromArgb(230, 230, 230), _
         Color.LightGray)
         e.Graphics.FillRectangle(mygradient, rect)
+        mygradient.Dispose()
     End Sub
 
     Private Sub OK_Button_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles OK_Button.Click

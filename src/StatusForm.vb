@@ -47,6 +47,7 @@ Public Class StatusForm
         linGrBrush = New LinearGradientBrush(startPoint, endPoint, Color.FromArgb(230, 230, 230), Color.LightGray)
 
         formGraphics.FillRectangle(linGrBrush, fillRect)
+        linGrBrush.Dispose()
     End Sub
 
     Private Sub StatusForm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing

@@ -4,9 +4,9 @@ Public Class YouTubeUrl
 
     'Validate the Url
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
-        ' Case-sensitive substring checks only; the three words may appear anywhere in the text.
-        ' And evaluates all three.
-        If txtURL.Text.Contains("http:") And txtURL.Text.Contains("youtube") And txtURL.Text.Contains("watch") Then
+        ' Case-sensitive substring checks only; the three words may appear anywhere in the text,
+        ' and the scheme may be the plain or the secure one. And evaluates all three.
+        If (txtURL.Text.Contains("http:") Or txtURL.Text.Contains("https:")) And txtURL.Text.Contains("youtube") And txtURL.Text.Contains("watch") Then
             ' Handlers run before the dialog closes, so the main window gets the address first.
             RaiseEvent BrowseToURL(txtURL.Text)
             Me.DialogResult = Windows.Forms.DialogResult.OK

@@ -105,9 +105,9 @@ Module YoutubeDownloadUtils
                 ' its days.
                 TimeLeft = dayDifference.Hours.ToString("00") & "h:" & dayDifference.Minutes.ToString("00") & "m:" & dayDifference.Seconds.ToString("00") & "s"
             End If
-            ' FindItemWithText returns the first item whose text begins with strFileName, so a
-            ' name that is a prefix of another name can match that other row.
-            Dim oProgressItem As ListViewItem = pListView.FindItemWithText(strFileName)
+            ' Only a row whose text is exactly strFileName is taken, so a name that is a prefix of
+            ' another name never matches that other row.
+            Dim oProgressItem As ListViewItem = pListView.Items.Cast(Of ListViewItem).FirstOrDefault(Function(item) item.Text = strFileName)
             If Not (oProgressItem Is Nothing) Then
                 ' Queue reports never overwrite an existing row; they only create one when it is
                 ' missing.
@@ -166,8 +166,9 @@ Module YoutubeDownloadUtils
                     End If
                 End If
             Next
-            ' The row is removed after its bar. Any exception in either step is swallowed.
-            Dim pLVI As ListViewItem = pListView.FindItemWithText(strFileName)
+            ' The row is removed after its bar, found by its exact text. Any exception in either
+            ' step is swallowed.
+            Dim pLVI As ListViewItem = pListView.Items.Cast(Of ListViewItem).FirstOrDefault(Function(item) item.Text = strFileName)
             If pLVI IsNot Nothing Then
                 pListView.Items.Remove(pLVI)
             End If
@@ -385,10 +386,10 @@ Module YoutubeDownloadUtils
             Dim length As Integer
 
             ' 28 is the length of the searched tag text, so start lands on the first character of
-            ' the title. If the tag is missing, LastIndexOf gives -1 and start becomes 27. No
-            ' exception is raised, and the text up to the next quote and bracket is returned
-            ' instead.
-            start = strHTMLDocument.LastIndexOf("<meta name=""title"" content=""") + 28
+            ' the title. A page without the tag yields the fixed fallback text below.
+            start = strHTMLDocument.LastIndexOf("<meta name=""title"" content=""")
+            If start < 0 Then Return "Could not extract title"
+            start += 28
             [end] = strHTMLDocument.IndexOf("""" + ">", start)
             length = [end] - start
             ' A negative length, when no closing quote and bracket follows start, throws and

@@ -44,7 +44,7 @@ Public Class BrowserTests
     End Sub
 
     <Fact>
-    Public Sub UrlDialogRefusesAnAddressThatIsNotAWatchPageAndPastesTheClipboard()
+    Public Sub UrlDialogRefusesAnAddressThatIsNotAWatchPagePastesTheClipboardAndTakesTheSecureScheme()
         Using ui As New Ui
             Dim main As Mainform = ui.ShowMain()
             ui.OnShown(Of YouTubeUrl)(Sub(dialog)
@@ -57,6 +57,16 @@ Public Class BrowserTests
             main.ToYouTubeURLToolStripMenuItem.PerformClick()
             Assert.Equal({"You did not enter a valid YouTube URL"}, ui.Messages)
             Assert.True(Ui.WaitUntil(Function() main.Text = "Colour Bars & Tone - YouTube"))
+
+            Dim secure As String = Pattern.Replace("http:", "https:")
+            ui.OnShown(Of YouTubeUrl)(Sub(dialog)
+                                          dialog.txtURL.Text = secure
+                                          dialog.OK_Button.PerformClick()
+                                          dialog.Cancel_Button.PerformClick()
+                                      End Sub)
+            main.ToYouTubeURLToolStripMenuItem.PerformClick()
+            Assert.Single(ui.Messages)
+            Assert.True(Ui.WaitUntil(Function() main.WebBrowser1.Url.ToString() = secure, 20))
         End Using
     End Sub
 

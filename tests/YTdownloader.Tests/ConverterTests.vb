@@ -20,12 +20,20 @@ Public Class ConverterTests
             Next
             conv.cbConvertTo.Text = "MP3"
             conv.cbFormat.Text = "MP3 192 kbit/s"
+            ' The same folder written as a share: "\\tmp\..." names it here too.
+            Dim share As String = "\" & folder.Replace("/", "\")
+            conv.txtOutputDir.Text = share
 
             Dim rowTypes As New HashSet(Of String)
             conv.OK_Button.PerformClick()
             Assert.Equal(0, conv.lvFiles.Items.Count)
             Dim status As StatusForm = Application.OpenForms.OfType(Of StatusForm).Single()
+            Assert.All(status.lvProgress.Items.Cast(Of ListViewItem), Sub(row) Assert.StartsWith(share & "\", row.Text))
+            ' The status list is changed only on the thread that owns it.
+            Dim threads As New HashSet(Of Integer)
+            AddHandler status.lvProgress.Invalidated, Sub() threads.Add(Threading.Thread.CurrentThread.ManagedThreadId)
             Assert.True(Ui.WaitForJobs(status, rowTypes))
+            Assert.Equal({Threading.Thread.CurrentThread.ManagedThreadId}, threads)
             Assert.Equal(2, Directory.GetFiles(folder, "*-MP3 192 kbits.mp3").Length)
             Assert.Contains("Conversion", rowTypes)
             Assert.All(Directory.GetFiles(folder, "*.mp3"), Sub(f) Assert.True(New FileInfo(f).Length > 10000))
