@@ -555,8 +555,8 @@ Public Class Mainform
 
     ''' <summary>
     ''' Progress counts hundredths of a second. Both the total and the current value are built the
-    ''' same way, and their ratio drives the bar. The values are Static,
-    ''' which works because only one conversion runs at a time.
+    ''' same way, and their ratio drives the bar. The values are Static, which works because only
+    ''' one conversion runs at a time.
     ''' </summary>
     Private Sub UpdateConversionProgress(ByVal YTtitle As String, ByVal FFMpegOutput As String, ByVal StartedAt As Date)
 
