@@ -463,7 +463,7 @@ Public Class Mainform
         Dim bw As System.ComponentModel.BackgroundWorker = sender
         Dim convinfo As Mainform.ConversionInfo = e.Argument
         Dim strOutput As String
-        Dim ffpegProc As Process = Nothing
+        Dim ffmpegProc As Process = Nothing
         Try
             ' This runs on the worker thread. The queue and the status list belong to the UI thread,
             ' so the work on them is handed to it with Invoke.
@@ -483,17 +483,17 @@ Public Class Mainform
             ffmpegStartInfo.RedirectStandardOutput = True
             ffmpegStartInfo.CreateNoWindow = True
 
-            ffpegProc = New Process
-            ffpegProc.StartInfo = ffmpegStartInfo
-            ffpegProc.Start()
+            ffmpegProc = New Process
+            ffmpegProc.StartInfo = ffmpegStartInfo
+            ffmpegProc.Start()
             ' The encoder's progress lines are read from standard error. Standard output is
             ' redirected but not read.
-            Dim ffmpegOutReader As StreamReader = ffpegProc.StandardError
+            Dim ffmpegOutReader As StreamReader = ffmpegProc.StandardError
             Do
                 ' And binds tighter than Or. WorkerSupportsCancellation is always True here, so
                 ' this stops on cancel-all or on a name or title match.
                 If bDoCancel And bw.WorkerSupportsCancellation Or (convinfo.InputFileName = FileToCancel Or convinfo.Title = FileToCancel) Then
-                    ffpegProc.Kill()
+                    ffmpegProc.Kill()
                     e.Cancel = True
                     Exit Do
                 End If
@@ -501,7 +501,7 @@ Public Class Mainform
                 strOutput = ffmpegOutReader.ReadLine
                 Me.Invoke(New MethodInvoker(Sub() UpdateConversionProgress(convinfo.Title, strOutput, convinfo.StartedAt)))
                 System.Windows.Forms.Application.DoEvents()
-            Loop Until ffpegProc.HasExited And strOutput = Nothing Or strOutput = ""
+            Loop Until ffmpegProc.HasExited And strOutput = Nothing Or strOutput = ""
 
         Catch ex As Exception
             MessageBox.Show(ex.Message, "YouTube downloader", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
@@ -510,16 +510,16 @@ Public Class Mainform
         End Try
 
         Try
-            If Not ffpegProc Is Nothing Then
+            If Not ffmpegProc Is Nothing Then
                 Dim started As Date = DateTime.Now
                 Thread.Sleep(100)
                 ' Polls for up to about 5 s, then allows up to 10 s more before closing the
                 ' handle, so the output file is released before it may be deleted.
-                While Not (ffpegProc.HasExited Or Math.Abs(DateTime.Now.Subtract(started).TotalMilliseconds) > 5000)
+                While Not (ffmpegProc.HasExited Or Math.Abs(DateTime.Now.Subtract(started).TotalMilliseconds) > 5000)
                     Thread.Sleep(100)
                 End While
-                ffpegProc.WaitForExit(10000)
-                ffpegProc.Close()
+                ffmpegProc.WaitForExit(10000)
+                ffmpegProc.Close()
                 Thread.Sleep(200)
             End If
 
