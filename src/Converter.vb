@@ -88,21 +88,21 @@ Public Class Converter
     End Sub
 
     Private Sub QueueFileForConversion(ByVal Filename As String)
-        Dim [of] As String = IO.Path.GetFileNameWithoutExtension(Filename)
+        Dim outputFile As String = IO.Path.GetFileNameWithoutExtension(Filename)
         ' Suffix is the current second then millisecond, padded to two and three digits: "clip" at
         ' 1 s 5 ms becomes "clip-01005". It keeps repeated names apart within one run.
-        [of] &= "-" & Date.Now.Second.ToString("00") & Date.Now.Millisecond.ToString("000")
+        outputFile &= "-" & Date.Now.Second.ToString("00") & Date.Now.Millisecond.ToString("000")
 
-        [of] = txtOutputDir.Text & "\" & [of]
+        outputFile = txtOutputDir.Text & "\" & outputFile
 
         ' Collapses the double separator when the folder already ends in "\": "C:\out\" & "\" &
         ' "clip-01005" gives "C:\out\clip-01005". The first character is kept as it is, so a share
         ' such as "\\server\out" keeps its leading "\\".
-        [of] = [of].Substring(0, 1) & [of].Substring(1).Replace("\\", "\")
+        outputFile = outputFile.Substring(0, 1) & outputFile.Substring(1).Replace("\\", "\")
 
         ' The output path carries no extension; the extension is looked up from the chosen type
         ' and format and passed separately.
-        RaiseEvent QueueConvert(Filename, [of], cbConvertTo.Text, cbFormat.Text, GetFileExtensionFromXMLResource(cbConvertTo.Text, cbFormat.Text))
+        RaiseEvent QueueConvert(Filename, outputFile, cbConvertTo.Text, cbFormat.Text, GetFileExtensionFromXMLResource(cbConvertTo.Text, cbFormat.Text))
 
         ' Lets the clock move on so the next file in this loop gets a different millisecond
         ' suffix.

@@ -55,10 +55,10 @@ Public Class Mainform
     Private FileToCancel As String = String.Empty
 
     Private Sub Mainform_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim x As Rectangle
-        x = Screen.PrimaryScreen.WorkingArea
+        Dim workingArea As Rectangle
+        workingArea = Screen.PrimaryScreen.WorkingArea
         ' Uses the full working-area height with the top edge at 0. The width stays as designed.
-        Me.Size = New Size(Me.Width, x.Height)
+        Me.Size = New Size(Me.Width, workingArea.Height)
         Dim tmpMainLocation As New Point(Me.Location)
         tmpMainLocation.Y = 0
         Me.Location = tmpMainLocation
@@ -333,14 +333,14 @@ Public Class Mainform
                     convinfo.ConvertTo = cbConvertTo.Text
                     convinfo.Format = cbFormat.Text
 
-                    Dim z As New Mainform.WorkqueueItem
-                    z.ConvInfo = convinfo
-                    z.DownloadURL = strDownLoadLink
-                    z.WorkWebClient = New System.Net.WebClient()
-                    AddHandler z.WorkWebClient.DownloadFileCompleted, AddressOf WebClient_DownloadFileCompleted
-                    AddHandler z.WorkWebClient.DownloadProgressChanged, AddressOf WebClient_DownloadProgressChanged
+                    Dim workq As New Mainform.WorkqueueItem
+                    workq.ConvInfo = convinfo
+                    workq.DownloadURL = strDownLoadLink
+                    workq.WorkWebClient = New System.Net.WebClient()
+                    AddHandler workq.WorkWebClient.DownloadFileCompleted, AddressOf WebClient_DownloadFileCompleted
+                    AddHandler workq.WorkWebClient.DownloadProgressChanged, AddressOf WebClient_DownloadProgressChanged
                     ' The job waits with IsQueueItem = True until Timer1_Tick starts the download.
-                    WorkArray.Add(z)
+                    WorkArray.Add(workq)
 
                     YoutubeDownloadUtils.ReportProgress(convinfo.Title, frmStatus.lvProgress, 0, 100, "Queue", System.DateTime.Now)
 
@@ -388,31 +388,31 @@ Public Class Mainform
 
             End If
 
-            Dim z As Mainform.WorkqueueItem = GetWorkqueueItem(convinfo.InputFileName)
+            Dim workq As Mainform.WorkqueueItem = GetWorkqueueItem(convinfo.InputFileName)
             If bHasError Then
-                z.IsConvertComplete = True
+                workq.IsConvertComplete = True
             End If
             ' A conversion job goes back to waiting with a new worker, and Timer1_Tick starts it
             ' once no other conversion runs.
             If Not convinfo.ConvertTo = "keep same" And Not bHasError Then
-                z.IsQueueItem = True
-                z.WorkConverter = New System.ComponentModel.BackgroundWorker
-                z.WorkConverter.WorkerSupportsCancellation = True
-                AddHandler z.WorkConverter.DoWork, AddressOf bw_DoWork
+                workq.IsQueueItem = True
+                workq.WorkConverter = New System.ComponentModel.BackgroundWorker
+                workq.WorkConverter.WorkerSupportsCancellation = True
+                AddHandler workq.WorkConverter.DoWork, AddressOf bw_DoWork
             Else
-                z.IsConvertComplete = True
+                workq.IsConvertComplete = True
             End If
 
-            z.IsDownLoading = False
-            z.IsDownCanceled = bHasError
-            z.IsDownComplete = True
+            workq.IsDownLoading = False
+            workq.IsDownCanceled = bHasError
+            workq.IsDownComplete = True
 
             ' A job with nothing left to do is removed here instead of waiting for the timer.
-            If z.IsConvertComplete Then
+            If workq.IsConvertComplete Then
                 YoutubeDownloadUtils.SetProcessDone(convinfo.Title, frmStatus.lvProgress)
                 Try
                     SyncLock WorkArray
-                        WorkArray.Remove(z)
+                        WorkArray.Remove(workq)
                     End SyncLock
                 Catch
                 End Try
@@ -467,10 +467,10 @@ Public Class Mainform
         Try
             ' This runs on the worker thread. The queue and the status list belong to the UI thread,
             ' so the work on them is handed to it with Invoke.
-            Dim z As Mainform.WorkqueueItem = Me.Invoke(New Func(Of Mainform.WorkqueueItem)(Function() GetWorkqueueItem(convinfo.InputFileName)))
-            z.IsConvertComplete = False
-            z.IsConverting = True
-            z.IsQueueItem = False
+            Dim workq As Mainform.WorkqueueItem = Me.Invoke(New Func(Of Mainform.WorkqueueItem)(Function() GetWorkqueueItem(convinfo.InputFileName)))
+            workq.IsConvertComplete = False
+            workq.IsConverting = True
+            workq.IsQueueItem = False
 
             Dim strPathToFFMpeg As String = YoutubeDownloadUtils.GetPathToFFMpeg()
 
@@ -538,10 +538,10 @@ Public Class Mainform
                 ' The flags are set and the job removed on the UI thread, where Timer1_Tick walks the
                 ' same list and new jobs are added to it.
                 Me.Invoke(New MethodInvoker(Sub()
-                                                Dim z As Mainform.WorkqueueItem = GetWorkqueueItem(convinfo.InputFileName)
-                                                z.IsConvertComplete = True
-                                                z.IsConverting = False
-                                                WorkArray.Remove(z)
+                                                Dim workq As Mainform.WorkqueueItem = GetWorkqueueItem(convinfo.InputFileName)
+                                                workq.IsConvertComplete = True
+                                                workq.IsConverting = False
+                                                WorkArray.Remove(workq)
                                             End Sub))
             Catch ex As Exception
 
@@ -785,17 +785,17 @@ Public Class Mainform
         convinfo.ConvertTo = ConvertTo
         convinfo.Format = Format
 
-        Dim z As New Mainform.WorkqueueItem
-        z.ConvInfo = convinfo
+        Dim workq As New Mainform.WorkqueueItem
+        workq.ConvInfo = convinfo
         ' There is nothing to download, so the job is marked downloaded and waits only for a
         ' conversion slot.
-        z.IsDownComplete = True
-        z.IsQueueItem = True
+        workq.IsDownComplete = True
+        workq.IsQueueItem = True
         YoutubeDownloadUtils.ReportProgress(convinfo.Title, frmStatus.lvProgress, 0, 100, "Queue", System.DateTime.Now)
-        z.WorkConverter = New System.ComponentModel.BackgroundWorker
-        z.WorkConverter.WorkerSupportsCancellation = True
-        AddHandler z.WorkConverter.DoWork, AddressOf bw_DoWork
-        WorkArray.Add(z)
+        workq.WorkConverter = New System.ComponentModel.BackgroundWorker
+        workq.WorkConverter.WorkerSupportsCancellation = True
+        AddHandler workq.WorkConverter.DoWork, AddressOf bw_DoWork
+        WorkArray.Add(workq)
 
         frmStatus.Show()
         frmStatus.BringToFront()
