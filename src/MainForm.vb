@@ -93,7 +93,7 @@ Public Class Mainform
 
     End Sub
 
-    Private Sub Form1_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
+    Private Sub Mainform_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
         Dim rectGradient As New Rectangle(0, 0, Me.Width, Me.Height)
         Dim gradientBrush As New LinearGradientBrush(New Point(0, 0), New Point(Me.Width, 0), Color.FromArgb(230, 230, 230), Color.LightGray)
         e.Graphics.FillRectangle(gradientBrush, rectGradient)

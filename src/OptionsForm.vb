@@ -49,7 +49,7 @@ Public Class OptionsForm
         End If
     End Sub
 
-    Private Sub Form1_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
+    Private Sub OptionsForm_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
         Dim rect As New Rectangle(0, 0, Me.Width, Me.Height)
         ''make it have a  gradient background
         Dim mygradient As New System.Drawing.Drawing2D.LinearGradientBrush( _

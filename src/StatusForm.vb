@@ -37,7 +37,7 @@ Public Class StatusForm
         Me.SetStyle(ControlStyles.UserPaint Or ControlStyles.ResizeRedraw Or ControlStyles.AllPaintingInWmPaint Or ControlStyles.DoubleBuffer, True)
     End Sub
 
-    Private Sub Form1_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
+    Private Sub StatusForm_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
         Dim linGrBrush As LinearGradientBrush
         Dim formGraphics As Graphics = e.Graphics
         Dim fillRect As New Rectangle(0, 0, Me.Width, Me.Height)
@@ -69,7 +69,7 @@ Public Class StatusForm
         End If
     End Sub
 
-    Private Sub btnClear_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
+    Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         RaiseEvent DoCancel(True)
     End Sub
 
