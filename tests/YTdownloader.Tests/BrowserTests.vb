@@ -3,10 +3,7 @@ Imports YTdownloader
 <Collection("site")>
 Public Class BrowserTests
 
-    Private ReadOnly site As Site
-
     Public Sub New(ByVal site As Site)
-        Me.site = site
         site.Use()
     End Sub
 

@@ -3,7 +3,7 @@ Imports YTdownloader
 
 Public Class ConverterTests
 
-    Private Shared Function OpenConverter(ByVal ui As Ui, ByVal main As Mainform) As Converter
+    Private Shared Function OpenConverter(ByVal main As Mainform) As Converter
         main.ConvertToolStripMenuItem.PerformClick()
         Ui.Pump()
         Return Application.OpenForms.OfType(Of Converter).Single()
@@ -14,7 +14,7 @@ Public Class ConverterTests
         Using ui As New Ui
             Dim folder As String = Ui.NewFolder()
             Dim main As Mainform = ui.ShowMain(folder)
-            Dim conv As Converter = OpenConverter(ui, main)
+            Dim conv As Converter = OpenConverter(main)
             For Each name As String In {"first.mp4", "second.mp4"}
                 conv.lvFiles.Items.Add(Ui.MakeMedia(Path.Combine(folder, name)))
             Next
@@ -45,7 +45,7 @@ Public Class ConverterTests
     Public Sub ConvertNamesWhatIsMissing()
         Using ui As New Ui
             Dim folder As String = Ui.NewFolder()
-            Dim conv As Converter = OpenConverter(ui, ui.ShowMain(folder))
+            Dim conv As Converter = OpenConverter(ui.ShowMain(folder))
             conv.cbConvertTo.SelectedIndex = -1
             conv.OK_Button.PerformClick()
             conv.cbConvertTo.Text = "WAV"

@@ -4,10 +4,7 @@ Imports YTdownloader
 <Collection("site")>
 Public Class DownloadTests
 
-    Private ReadOnly site As Site
-
     Public Sub New(ByVal site As Site)
-        Me.site = site
         site.Use()
     End Sub
 
